@@ -16,7 +16,7 @@ Public Class envForm
             ' Index 0 is the "custom" row because addGccData adds it first. Its path "null" keeps
             ' generation blocked until a folder is chosen.
             If cmbgcc.SelectedIndex = 0 Then
-                lblPath.Text = (gccTable(0).Item(1).ToString())
+                lblPath.Text = (gccTable.Rows(0).Item(1).ToString())
                 btnoGetPath.Visible = True
                 btnoGetPath.Select()
                 isFirstChge = False
@@ -39,7 +39,7 @@ Public Class envForm
         addGccData()
         Dim listGcc As New ArrayList
         For i = 0 To gccTable.Rows.Count - 1 Step 1
-            listGcc.Add(gccTable(i)(0).ToString())
+            listGcc.Add(gccTable.Rows(i)(0).ToString())
         Next
 
         Dim tstr As String = "1.复制到bsp目录下。 &2.在rtconfig.py文件的首行添加 &  import scons_config ,保存后退出。&3.打开scons_config.exe来选择RTT_ROOT，&  和编译工具链后点击生成即可。"
