@@ -7,7 +7,7 @@ Public Class envForm
 
     Const envPath = "env\tools\gnu_gcc"
 
-    Private Sub GUI_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub envForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         btnGetRoot.Focus()
     End Sub
 
@@ -34,7 +34,7 @@ Public Class envForm
         End Try
     End Sub
 
-    Private Sub GUI_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub envForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         'GUI加载时，添加下拉列表内容
         addGccData()
         Dim listGcc As New ArrayList
@@ -78,7 +78,7 @@ Public Class envForm
         dtRow(1) = envPath + "\xtensa_gcc\bin"
         gccTable.Rows.Add(dtRow)
     End Sub
-    Private Sub btnofd_Click(sender As Object, e As EventArgs) Handles btnoGetPath.Click
+    Private Sub btnoGetPath_Click(sender As Object, e As EventArgs) Handles btnoGetPath.Click
         Try
             Dim fol As New FolderBrowserDialog()
             fol.Description = "请选择工具链地址 "
@@ -90,7 +90,7 @@ Public Class envForm
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnGetRoot.Click
+    Private Sub btnGetRoot_Click(sender As Object, e As EventArgs) Handles btnGetRoot.Click
         Try
             Dim fol As New FolderBrowserDialog()
             fol.Description = "请选择th-thread根目录 "
